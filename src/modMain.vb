@@ -1,0 +1,72 @@
+Module modMain
+    Public AppName = "mireZa Guard 2.03"
+    Public FindColor = Color.FromArgb(27, 198, 180)
+    Public FilePath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\mireZa\Sensor"
+
+    Public CurrDevice As mireZa
+    Public DeviceImage As Image
+    Public DevicePswd As String
+
+    Public Lang As String = "PL"
+    Public res As Resources.ResourceManager
+
+#Region " *** Sub Main *** "
+    Public Function DeviceShow(ByVal device As mireZa) As Boolean
+        If (device.Manuf And &HFF00) = &HA200 Or (device.Manuf And &HFF00) = &H8800 Then Return True
+        Return False
+    End Function
+
+    Public Sub Init()
+    End Sub
+
+    Public Sub DeviceClick()
+        ReadNames()
+        If ReadData() Then
+            frmScan.ShowAction(False)
+            frmDoc.DeviceName = CurrDevice.Name
+            frmDoc.ShowDialog()
+        End If
+    End Sub
+
+    Public Sub FileClick(ByVal devName As String)
+        frmDoc.DeviceName = devName
+        frmDoc.ShowDialog()
+    End Sub
+
+    Public Sub FileExport(ByVal devName As String, ByVal csvFile As String)
+    End Sub
+
+    ' read sensors data
+    Private Function ReadData() As Boolean
+        ' clear buffer
+        Dim buff(65535) As Byte
+
+        ' read eeprom data
+        Dim pos As UInt32 = ReadEepromData(Date.Now, buff)
+
+        ' clear Eeprom
+        If Not ClearEepromData(Date.Now) Then Return False
+
+        ' disconnect + clear usb deviceList
+        Disconnect()
+
+        If IO.Directory.Exists("C:/temp") Then IO.File.WriteAllBytes("C:/temp/mireZa.bin", buff)
+
+        If pos = 0 Then
+            MsgBox(GetStringMsg("no_data"), MsgBoxStyle.Critical)
+            Return True
+        End If
+
+        'open csv file
+        Dim csvFile As String = FilePath & "/" & CurrDevice.Name
+        If IO.Directory.Exists(csvFile) = False Then IO.Directory.CreateDirectory(csvFile)
+
+        ' eeprom data conversion
+        SaveCsvFile(csvFile, buff, pos, CurrDevice.Manuf)
+        Return True
+
+    End Function
+
+#End Region
+
+End Module
