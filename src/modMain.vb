@@ -11,6 +11,12 @@ Module modMain
     Public res As Resources.ResourceManager
 
 #Region " *** Sub Main *** "
+    Public Sub Main()
+        res = New Resources.ResourceManager("i_Node_Guard.Messages", GetType(modMain).Assembly)
+        Init()
+        Application.Run(frmScan)
+    End Sub
+
     Public Function DeviceShow(ByVal device As mireZa) As Boolean
         If (device.Manuf And &HFF00) = &HA200 Or (device.Manuf And &HFF00) = &H8800 Then Return True
         Return False
@@ -18,6 +24,10 @@ Module modMain
 
     Public Sub Init()
     End Sub
+
+    Public Function GetStringMsg(ByVal name As String) As String
+        Return res.GetString(Lang & "_" & name)
+    End Function
 
     Public Sub DeviceClick()
         ReadNames()
@@ -54,7 +64,7 @@ Module modMain
 
         If pos = 0 Then
             MsgBox(GetStringMsg("no_data"), MsgBoxStyle.Critical)
-            Return True
+            Return IO.Directory.Exists(FilePath & "/" & CurrDevice.Name)
         End If
 
         'open csv file
