@@ -74,7 +74,7 @@ Public Class frmDoc
         lsvScan.Items.Add(item)
     End Sub
 
-    Private Function getDate(ByVal file As String) As Date
+    Friend Shared Function getDate(ByVal file As String) As Date
         Dim fname As String = file.Substring(file.Length - 14, 10)
         Dim fnameparts As String() = Split(fname, "_")
         Return New Date(Val(fnameparts(0)), Val(fnameparts(1)), Val(fnameparts(2)))

@@ -62,4 +62,12 @@ Public Class frmScan
     Private Sub lsvFiles_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lsvFiles.DoubleClick
         FileClick(lsvFiles.SelectedItems(0).Text)
     End Sub
+
+    Private Sub btnExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExport.Click
+        If lsvFiles.SelectedItems.Count = 0 Then Exit Sub
+        Dim devName As String = lsvFiles.SelectedItems(0).Text
+        Using dlg As New SaveFileDialog With {.Filter = "CSV|*.csv", .FileName = devName & ".csv"}
+            If dlg.ShowDialog() = DialogResult.OK Then FileExport(devName, dlg.FileName)
+        End Using
+    End Sub
 End Class

@@ -44,6 +44,15 @@ Module modMain
     End Sub
 
     Public Sub FileExport(ByVal devName As String, ByVal csvFile As String)
+        Dim Files() As String = IO.Directory.GetFiles(FilePath & "\" & devName)
+        Array.Sort(Files)
+        Using csv As New IO.StreamWriter(csvFile)
+            For Each file As String In Files
+                For Each line As String In IO.File.ReadAllLines(file)
+                    csv.WriteLine(frmDoc.getDate(file).ToString("dd-MM-yyyy") & ";" & line)
+                Next
+            Next
+        End Using
     End Sub
 
     ' read sensors data
