@@ -38,26 +38,29 @@ Public Class frmDoc
         lsvScan.Items.Clear()
         RowNumber = 0
         FileOpen(1, file, OpenMode.Input)
-        Do While Not EOF(1)
-            Line = LineInput(1)
-            parts = Line.Split(";")
-            If parts.Count >= 2 Then
-                type = Val(parts(1))
-                If (type = 5) Then
-                    If parts.Count = 5 Then
-                        RSSI = Val(parts(3))
-                        dist = 10 ^ ((1 + (Math.Abs(RSSI) - 55) / 6) * Math.Log10(2)) : dist = dist * 0.33 * 0.33
-                        AddRow(parts(0), parts(2), dist)
+        Try
+            Do While Not EOF(1)
+                Line = LineInput(1)
+                parts = Line.Split(";")
+                If parts.Count >= 2 Then
+                    type = Val(parts(1))
+                    If (type = 5) Then
+                        If parts.Count = 5 Then
+                            RSSI = Val(parts(3))
+                            dist = 10 ^ ((1 + (Math.Abs(RSSI) - 55) / 6) * Math.Log10(2)) : dist = dist * 0.33 * 0.33
+                            AddRow(parts(0), parts(2), dist)
+                        End If
                     End If
                 End If
-            End If
-        Loop
-        FileClose(1)
+            Loop
+        Finally
+            FileClose(1)
+        End Try
     End Sub
 
     Dim tempo As String
 
-    Private Sub AddRow(ByVal time As String, ByVal addr As String, ByVal distance As Byte)
+    Private Sub AddRow(ByVal time As String, ByVal addr As String, ByVal distance As Single)
         Dim row(4) As String
         If RowNumber = 0 Then tempo = ""
         If tempo <> time Then

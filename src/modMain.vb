@@ -63,8 +63,17 @@ Module modMain
         ' read eeprom data
         Dim pos As UInt32 = ReadEepromData(Date.Now, buff)
 
+        'open csv file
+        Dim csvFile As String = FilePath & "/" & CurrDevice.Name
+        If pos > 0 Then
+            If IO.Directory.Exists(csvFile) = False Then IO.Directory.CreateDirectory(csvFile)
+
+            ' eeprom data conversion, saved before the eeprom is cleared
+            SaveCsvFile(csvFile, buff, pos, CurrDevice.Manuf)
+        End If
+
         ' clear Eeprom
-        If Not ClearEepromData(Date.Now) Then Return False
+        If Not ClearEepromData(Date.Now) Then Disconnect() : Return False
 
         ' disconnect + clear usb deviceList
         Disconnect()
@@ -76,12 +85,6 @@ Module modMain
             Return IO.Directory.Exists(FilePath & "/" & CurrDevice.Name)
         End If
 
-        'open csv file
-        Dim csvFile As String = FilePath & "/" & CurrDevice.Name
-        If IO.Directory.Exists(csvFile) = False Then IO.Directory.CreateDirectory(csvFile)
-
-        ' eeprom data conversion
-        SaveCsvFile(csvFile, buff, pos, CurrDevice.Manuf)
         Return True
 
     End Function

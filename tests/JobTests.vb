@@ -27,9 +27,18 @@ Public Class JobTests
                                                                           CType(s, frmDoc).Close()
                                                                       End Sub
 
+            ' a file where the device's folder goes: the records can't be saved, so the memory is kept
             ScanDevices()
             CurrDevice = DeviceList.Single()
             Assert.True(Connect(CurrDevice))
+            File.WriteAllText(Path.Combine(Folder, "NODE1"), "")
+            Assert.ThrowsAny(Of IOException)(Sub() DeviceClick())
+            File.Delete(Path.Combine(Folder, "NODE1"))
+
+            ScanDevices()
+            CurrDevice = DeviceList.Single()
+            Assert.True(Connect(CurrDevice))
+            Assert.Equal(60UI, ReadEepromData(Date.Now, New Byte(65535) {}))
             DeviceClick()
 
             Assert.Equal("02-12-2026", shownDay)
@@ -81,11 +90,11 @@ Public Class JobTests
     <Fact>
     Public Sub ShowsTheSavedDaysNewestFirst()
         WriteDay("NODE1", "2026_12_01", "08:15:00;5;00A0500C1A01;-60;", "08:15:00;5;00A0500C1A02;-85;", "09:30:10;5;00A0500C1A03;-55;")
-        WriteDay("NODE1", "2026_12_02", "10:00:00;5;00A0500C1A01;-80;", "10:00:05;1;00A0500C1A01;-80;")
+        WriteDay("NODE1", "2026_12_02", "10:00:00;5;00A0500C1A01;-80;", "10:00:00;5;00A0500C1A02;-120;", "10:00:05;1;00A0500C1A01;-80;")
         Using doc As New frmDoc With {.DeviceName = "NODE1"}
             doc.Show()
             Assert.Equal("02-12-2026", doc.lblDate.Text)
-            Assert.Equal({"1|10:00:00|00A0500C1A01|4 m|"}, Rows(doc))
+            Assert.Equal({"1|10:00:00|00A0500C1A01|4 m|", "||00A0500C1A02|397 m|"}, Rows(doc))
 
             doc.picBack.GetType().GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(doc.picBack, {EventArgs.Empty})
             Assert.Equal("01-12-2026", doc.lblDate.Text)
