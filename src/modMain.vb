@@ -82,7 +82,7 @@ Module modMain
 
         If pos = 0 Then
             MsgBox(GetStringMsg("no_data"), MsgBoxStyle.Critical)
-            Return IO.Directory.Exists(FilePath & "/" & CurrDevice.Name)
+            Return IO.Directory.Exists(csvFile)
         End If
 
         Return True
