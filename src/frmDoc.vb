@@ -32,7 +32,6 @@ Public Class frmDoc
         Dim parts() As String = Nothing
         Dim type As Double
         Dim RSSI As Single
-        Dim len As Integer
         Dim dist As Single
 
         lsvScan.Items.Clear()
@@ -58,16 +57,16 @@ Public Class frmDoc
         End Try
     End Sub
 
-    Dim tempo As String
+    Dim lastTime As String
 
     Private Sub AddRow(ByVal time As String, ByVal addr As String, ByVal distance As Single)
         Dim row(4) As String
-        If RowNumber = 0 Then tempo = ""
-        If tempo <> time Then
+        If RowNumber = 0 Then lastTime = ""
+        If lastTime <> time Then
             RowNumber += 1
             row(0) = RowNumber.ToString
             RowColorSelect = Not RowColorSelect
-            tempo = time
+            lastTime = time
             row(1) = time
         End If
         row(2) = addr
