@@ -12,10 +12,10 @@ Public Class frmDoc
     Private Sub frmDoc_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = DeviceName
         pnlTitle.BackColor = Color.FromArgb(51, 56, 60)
-        lblDay.BackColor = Color.FromArgb(206, 241, 237)
-        lblDate.BackColor = Color.FromArgb(206, 241, 237)
-        picBack.BackColor = Color.FromArgb(27, 198, 180)
-        picNext.BackColor = Color.FromArgb(27, 198, 180)
+        lblDay.BackColor = RowColor2
+        lblDate.BackColor = RowColor2
+        picBack.BackColor = FindColor
+        picNext.BackColor = FindColor
 
         Files = System.IO.Directory.GetFiles(FilePath & "\" & DeviceName)
         Array.Sort(Files)
