@@ -64,12 +64,12 @@ Module modMain
         Dim pos As UInt32 = ReadEepromData(Date.Now, buff)
 
         'open csv file
-        Dim csvFile As String = FilePath & "/" & CurrDevice.Name
+        Dim csvFolder As String = FilePath & "/" & CurrDevice.Name
         If pos > 0 Then
-            If IO.Directory.Exists(csvFile) = False Then IO.Directory.CreateDirectory(csvFile)
+            If IO.Directory.Exists(csvFolder) = False Then IO.Directory.CreateDirectory(csvFolder)
 
             ' eeprom data conversion, saved before the eeprom is cleared
-            SaveCsvFile(csvFile, buff, pos, CurrDevice.Manuf)
+            SaveCsvFile(csvFolder, buff, pos, CurrDevice.Manuf)
         End If
 
         ' clear Eeprom
@@ -82,7 +82,7 @@ Module modMain
 
         If pos = 0 Then
             MsgBox(GetStringMsg("no_data"), MsgBoxStyle.Critical)
-            Return IO.Directory.Exists(csvFile)
+            Return IO.Directory.Exists(csvFolder)
         End If
 
         Return True
